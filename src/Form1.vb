@@ -84,7 +84,15 @@ Public Class Form1
         ' Order matters: the original leaves the map path first, because CopyTo without overwrite
         ' throws if the destination exists.
         ofiDestFile.MoveTo(strMapBackup)
-        ofiModFile.CopyTo(strMap)
+        Try
+            ofiModFile.CopyTo(strMap)
+        Catch
+            ' Roll back, so that a failed copy leaves the original map in place and no backup folder.
+            System.IO.File.Delete(strMap)
+            System.IO.File.Move(strMapBackup, strMap)
+            System.IO.Directory.Delete(strBackup)
+            Throw
+        End Try
         MessageBox.Show("Mod installed successfully! If you wish to remove this mod, and restore the original map file, simply click Uninstall", "Halo Mod Installer", MessageBoxButtons.OK)
     End Sub
 
@@ -119,10 +127,13 @@ Public Class Form1
             Exit Sub
         End If
         Dim ofiDestFile As New System.IO.FileInfo(strMap)
-        ' The mod copy must go first because MoveTo will not replace an existing file.
-        ofiDestFile.Delete()
-        Dim ofiBackupFile As New System.IO.FileInfo(strMapBackup)
-        ofiBackupFile.MoveTo(strMap)
+        ' Without a backup map (its move failed at install) the map in place is the original: keep it.
+        If System.IO.File.Exists(strMapBackup) Then
+            ' The mod copy must go first because MoveTo will not replace an existing file.
+            ofiDestFile.Delete()
+            Dim ofiBackupFile As New System.IO.FileInfo(strMapBackup)
+            ofiBackupFile.MoveTo(strMap)
+        End If
         ' Directory.Delete without recursion needs an empty folder, which holds once the single
         ' backup map has moved out.
         System.IO.Directory.Delete(strBackup)

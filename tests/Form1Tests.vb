@@ -117,6 +117,11 @@ Public Class Form1Tests
         Assert.Equal({Caption & "|Mod uninstalled successfully! Your original map file has been restored."}, Click(Find(Of Button)("btnUninstall")))
         Assert.Equal(original, File.ReadAllText(TrialMap))
         Assert.False(Directory.Exists(TrialBackup))
+        ' A backup folder without a backup map (its move failed at install) keeps the original.
+        Directory.CreateDirectory(TrialBackup)
+        Click(Find(Of Button)("btnUninstall"))
+        Assert.Equal(original, File.ReadAllText(TrialMap))
+        Assert.False(Directory.Exists(TrialBackup))
     End Sub
 
     <Fact>
