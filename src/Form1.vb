@@ -87,10 +87,10 @@ Public Class Form1
         Try
             ofiModFile.CopyTo(strMap)
         Catch
-            ' Roll back, so that a failed copy leaves the original map in place and no backup folder.
-            System.IO.File.Delete(strMap)
-            System.IO.File.Move(strMapBackup, strMap)
-            System.IO.Directory.Delete(strBackup)
+            ' Roll back through uninstall, without its message, so that a failed copy leaves the
+            ' original map in place and no backup folder.
+            blnInstallClick = True
+            Me.btnUninstall.PerformClick()
             Throw
         End Try
         MessageBox.Show("Mod installed successfully! If you wish to remove this mod, and restore the original map file, simply click Uninstall", "Halo Mod Installer", MessageBoxButtons.OK)
